@@ -523,9 +523,10 @@ L010:
     End Sub
 
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
-        ' TextBox1 needs at least two characters; the first two become the two accepted marks.
-        qslmk1 = TextBox1.Text.Substring(0, 1)
-        qslmk2 = TextBox1.Text.Substring(1, 1)
+        ' The first two characters of TextBox1 become the two accepted marks; a missing one accepts
+        ' nothing.
+        qslmk1 = Mid(TextBox1.Text, 1, 1)
+        qslmk2 = Mid(TextBox1.Text, 2, 1)
         MessageBox.Show(qslmk1, "QSL受領マーク1")
         MessageBox.Show(qslmk2, "QSL受領マーク2")
 
@@ -557,9 +558,9 @@ L010:
         End If
 
         jia_ari = InStr(rmks, "JIA")
-        ' InStr is 1-based and Substring 0-based, so index jia_ari + 2 is the first character
-        ' after "JIA". Example: "xJIA-42-101" gives 2, and Substring(4) is "-42-101".
-        jianrup = rmks.Substring(jia_ari + 2)
+        ' InStr and Mid are 1-based, so position jia_ari + 3 is the first character after "JIA".
+        ' Example: "xJIA-42-101" gives 2, and Mid(rmks, 5) is "-42-101". Past the end it is "".
+        jianrup = Mid(rmks, jia_ari + 3)
 
         l = jianrup.Length()
         If l < 8 Then
@@ -749,9 +750,9 @@ L011:
 
         End If
 
-        ' Anything beginning "43" maps to 435 and anything beginning "5" to 50, before the table
-        ' lookup.
-        If Mid(text, 1, 2) = "43" Then
+        ' Anything beginning "43" but the satellite pair maps to 435 and anything beginning "5" to
+        ' 50, before the table lookup.
+        If Mid(text, 1, 2) = "43" And text <> "435/145" Then
             text = "435"
         End If
 

@@ -93,7 +93,6 @@ Public Class ForJIA2Tests
 
     <Fact>
     Public Sub NewReceiptMarksReplaceTheOldOnes()
-        form.Controls("TextBox1").Text = "eN"
         ' 決定 shows each mark in a message box; the timer closes them.
         Using closer As New Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -102,12 +101,17 @@ Public Class ForJIA2Tests
                                         Next
                                     End Sub
             closer.Start()
+            form.Controls("TextBox1").Text = "eN"
             Click("Button3")
+            Dim result = Run(Log)
+            Assert.Equal("JIA-QSL-CFM件数 2 重複有り", result(1))
+            Assert.Contains("42-102,久賀島,ひさかじま,鈴木,2024/05/04,JA6DDD,7,五島市", result)
+            Assert.Contains("46-102,屋久島,やくしま", result)
+            ' A single character is the one accepted mark.
+            form.Controls("TextBox1").Text = "N"
+            Click("Button3")
+            Assert.Equal("JIA-QSL-CFM件数 1 重複有り", Run(Log)(1))
         End Using
-        Dim result = Run(Log)
-        Assert.Equal("JIA-QSL-CFM件数 2 重複有り", result(1))
-        Assert.Contains("42-102,久賀島,ひさかじま,鈴木,2024/05/04,JA6DDD,7,五島市", result)
-        Assert.Contains("46-102,屋久島,やくしま", result)
     End Sub
 
     <Fact>
@@ -122,10 +126,11 @@ Public Class ForJIA2Tests
             "2024/06/01,JA6FFF,6,7,CW,7,五島市,J,599,JE*,,一,JIA-42-165 欠番",
             "2024/06/02,JA1GGG,1,7,CW,7,市,J,599,JE*,,二,JIA-02-101 無県",
             "2024/06/03,JA6HHH,6,7,CW,7,市,J,599,JE*,,三,JIA-AB-101 文字",
-            "2024/06/04,JA6III,6,7,CW,7,市,J,599,JE*,,四,JIA-42-101"}
+            "2024/06/04,JA6III,6,7,CW,7,市,J,599,JE*,,四,JIA-42-101",
+            "2024/06/05,JA6JJJ,6,7,CW,7,市,J,599,JE*,,五,"}
         Dim result = Run(faulty)
-        Assert.Equal({"JIA番号に不備が4件ありました。", "欠番？" & faulty(0), "県番号？" & faulty(1), "県番号？" & faulty(2), "不明？" & faulty(3)},
-                     result.Skip(result.Length - 5))
+        Assert.Equal({"JIA番号に不備が5件ありました。", "欠番？" & faulty(0), "県番号？" & faulty(1), "県番号？" & faulty(2), "不明？" & faulty(3), "不明？" & faulty(4)},
+                     result.Skip(result.Length - 6))
     End Sub
 
     <Theory>
