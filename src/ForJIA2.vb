@@ -96,9 +96,7 @@ Public Class ForJIA2
         Dim kenmei As String       ' 局名
         Dim kn As Integer = 0      ' 局数
         Dim yr As Integer = 0    ' JIA番号の不備件数
-        Dim yrn As Char()
-        Dim moji As String = ","
-        yrn = moji.ToCharArray()
+        Dim yrn As Char() = ",".ToCharArray()
 
         Dim sw As StreamWriter
         Dim sw2 As StreamWriter
@@ -121,11 +119,9 @@ Public Class ForJIA2
         Dim Memo As String
 
         Dim Frequency As String
-        Dim tmp_call As String
         Dim tmp_cname As String
         Dim tmp_ken As String
 
-        tmp_call = ""
         tmp_cname = ""
         Area = ""
 
@@ -148,7 +144,6 @@ Public Class ForJIA2
         Dim qmyk(450) As String
         Dim qmy(450) As String
         Dim kmy(450) As String
-        Dim jr(500) As String
         Dim ky As String
         Dim cl As String
         Dim cn As String
@@ -392,7 +387,6 @@ L010:
 
         ListBox1.Items.Add("ＪＩＡ　ＱＳＬＣＡＲＤ　ＬＩＳＴ  " & DateString)
         sw.WriteLine("ＪＩＡ　ＱＳＬＣＡＲＤ　ＬＩＳＴ  " & DateString)
-        Dim cnt As Integer = 1
         i = 1
 
         hit = 0
@@ -425,18 +419,17 @@ L010:
             tmp_ken = cl.Substring(0, 2)
             ' An unlisted code returns the second argument unchanged, here the form caption.
             tmp_ken = KenmeiCheckFunc(tmp_ken, Me.Text)
-            tmp_call = tmp_ken
 
-            If tmp_cname <> tmp_call Then
+            If tmp_cname <> tmp_ken Then
 
                 ListBox1.Items.Add("")
-                ListBox1.Items.Add(tmp_call)
+                ListBox1.Items.Add(tmp_ken)
 
                 sw.WriteLine("")
-                sw.WriteLine(tmp_call)
+                sw.WriteLine(tmp_ken)
             End If
 
-            tmp_cname = tmp_call
+            tmp_cname = tmp_ken
 
             ListBox1.Items.Add(qso)
             sw.WriteLine(qso)
@@ -481,11 +474,11 @@ L010:
         End If
         If itiranflg = 0 Then
             ' ”一覧JIAｗork.csvを作成する”Flug 
-            Dim result As DialogResult = MessageBox.Show(
+            MessageBox.Show(
     drvmoji & " を選びました。JIA申請用のファイル(csv)を作ります。",
     "ForJIAkan11 V1.5  by NORSATIX")
         Else
-            Dim result As DialogResult = MessageBox.Show(
+            MessageBox.Show(
     drvmoji & " を選びました。JIA申請用のファイル(csv)と一覧ファイル(csv)を作ります。",
     "ForJIAkan11 V1.5  by NORSATIX")
         End If
@@ -512,7 +505,7 @@ L010:
         ListBox1.Items.Clear()
 
         Call LoadData()
-        Dim result2 As DialogResult = MessageBox.Show(owari,
+        MessageBox.Show(owari,
                                                       "JIA-Tool"
 )
 
