@@ -96,7 +96,7 @@ Public Class ForJIA2
         Dim kenmei As String       ' 局名
         Dim kn As Integer = 0      ' 局数
         Dim yr As Integer = 0    ' JIA番号の不備件数
-        Dim yrn As Char() = ",".ToCharArray()
+        Dim separator As Char() = ",".ToCharArray()
 
         Dim sw As StreamWriter
         Dim sw2 As StreamWriter
@@ -119,10 +119,10 @@ Public Class ForJIA2
         Dim Memo As String
 
         Dim Frequency As String
-        Dim tmp_cname As String
+        Dim last_ken As String
         Dim tmp_ken As String
 
-        tmp_cname = ""
+        last_ken = ""
         Area = ""
 
 
@@ -178,26 +178,26 @@ Public Class ForJIA2
         For cy = 1 To j
 
             st = wr(cy)
-            ' Each line needs at least 12 fields; yr_man(11) throws otherwise.
-            Dim yr_man() As String = st.Split(yrn)
+            ' Each line needs at least 12 fields; log_field(11) throws otherwise.
+            Dim log_field() As String = st.Split(separator)
             stakk = st
 
             ' JIA　QSL CFM LIST
 
 
-            JST1 = yr_man(0)
-            Call_Name = yr_man(1)
-            Area = yr_man(2)
-            Frequency = yr_man(3)
-            Mode1 = yr_man(4)
-            Band = yr_man(5)
-            QTH = yr_man(6)
-            QslCard = yr_man(7)
-            Rst = yr_man(8)
-            QslRmks = yr_man(9)
-            Memo = yr_man(10)
+            JST1 = log_field(0)
+            Call_Name = log_field(1)
+            Area = log_field(2)
+            Frequency = log_field(3)
+            Mode1 = log_field(4)
+            Band = log_field(5)
+            QTH = log_field(6)
+            QslCard = log_field(7)
+            Rst = log_field(8)
+            QslRmks = log_field(9)
+            Memo = log_field(10)
 
-            kenmei = yr_man(11)      ' 局名
+            kenmei = log_field(11)      ' 局名
             If kenmei = "" Then        ' 局名無しならば　QTH不明
                 kenmei = "QTH不明"
             End If
@@ -368,12 +368,12 @@ L010:
 
                 st = filestr.ReadLine()
                 ' Each jia.csv line needs at least 3 fields.
-                Dim ymr_rem() As String = st.Split(yrn)
+                Dim jia_field() As String = st.Split(separator)
 
                 cy = cy + 1
-                qmyk(cy) = ymr_rem(0)
-                qmy(cy) = ymr_rem(1)
-                kmy(cy) = ymr_rem(2)
+                qmyk(cy) = jia_field(0)
+                qmy(cy) = jia_field(1)
+                kmy(cy) = jia_field(2)
             Loop
             filestr.Close()
         End If
@@ -420,7 +420,7 @@ L010:
             ' An unlisted code returns the second argument unchanged, here the form caption.
             tmp_ken = KenmeiCheckFunc(tmp_ken, Me.Text)
 
-            If tmp_cname <> tmp_ken Then
+            If last_ken <> tmp_ken Then
 
                 ListBox1.Items.Add("")
                 ListBox1.Items.Add(tmp_ken)
@@ -429,7 +429,7 @@ L010:
                 sw.WriteLine(tmp_ken)
             End If
 
-            tmp_cname = tmp_ken
+            last_ken = tmp_ken
 
             ListBox1.Items.Add(qso)
             sw.WriteLine(qso)
